@@ -48,18 +48,14 @@ Partial Class Form1
         Me.InsertbeforeselectionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.InsertafterselectionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.InsertandreplaceselectionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.leftRaftingContainer = New System.Windows.Forms.RaftingContainer
-        Me.rightRaftingContainer = New System.Windows.Forms.RaftingContainer
-        Me.topRaftingContainer = New System.Windows.Forms.RaftingContainer
-        Me.bottomRaftingContainer = New System.Windows.Forms.RaftingContainer
+        Me.leftRaftingContainer = New System.Windows.Forms.ToolStripPanel
+        Me.rightRaftingContainer = New System.Windows.Forms.ToolStripPanel
+        Me.topRaftingContainer = New System.Windows.Forms.ToolStripPanel
+        Me.bottomRaftingContainer = New System.Windows.Forms.ToolStripPanel
         Me.txtMessage = New System.Windows.Forms.TextBox
         Me.AxHTMLed1 = New AxlorbeVia.AxHTMLed
         Me.MenuStrip1.SuspendLayout()
-        CType(Me.leftRaftingContainer, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.rightRaftingContainer, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.topRaftingContainer, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.topRaftingContainer.SuspendLayout()
-        CType(Me.bottomRaftingContainer, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.AxHTMLed1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -69,7 +65,6 @@ Partial Class Form1
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Padding = New System.Windows.Forms.Padding(6, 2, 0, 2)
-        Me.MenuStrip1.Raft = System.Windows.Forms.RaftingSides.Left
         Me.MenuStrip1.TabIndex = 0
         Me.MenuStrip1.Text = "MenuStrip1"
         '
@@ -77,168 +72,141 @@ Partial Class Form1
         '
         Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenFileToolStripMenuItem, Me.SaveToFileToolStripMenuItem, Me.SaveToWebserverToolStripMenuItem, Me.PrintToolStripMenuItem, Me.ExitToolStripMenuItem})
         Me.FileToolStripMenuItem.Name = "FileToolStripMenuItem"
-        Me.FileToolStripMenuItem.SettingsKey = "Form1.FileToolStripMenuItem"
         Me.FileToolStripMenuItem.Text = "File"
         '
         'OpenFileToolStripMenuItem
         '
         Me.OpenFileToolStripMenuItem.Name = "OpenFileToolStripMenuItem"
-        Me.OpenFileToolStripMenuItem.SettingsKey = "Form1.OpenFileToolStripMenuItem"
         Me.OpenFileToolStripMenuItem.Text = "Open File"
         '
         'SaveToFileToolStripMenuItem
         '
         Me.SaveToFileToolStripMenuItem.Name = "SaveToFileToolStripMenuItem"
-        Me.SaveToFileToolStripMenuItem.SettingsKey = "Form1.SaveToFileToolStripMenuItem"
         Me.SaveToFileToolStripMenuItem.Text = "Save To File"
         '
         'SaveToWebserverToolStripMenuItem
         '
         Me.SaveToWebserverToolStripMenuItem.Name = "SaveToWebserverToolStripMenuItem"
-        Me.SaveToWebserverToolStripMenuItem.SettingsKey = "Form1.SaveToWebserverToolStripMenuItem"
         Me.SaveToWebserverToolStripMenuItem.Text = "Save To Webserver"
         '
         'PrintToolStripMenuItem
         '
         Me.PrintToolStripMenuItem.Name = "PrintToolStripMenuItem"
-        Me.PrintToolStripMenuItem.SettingsKey = "Form1.PrintToolStripMenuItem"
         Me.PrintToolStripMenuItem.Text = "Print"
         '
         'ExitToolStripMenuItem
         '
         Me.ExitToolStripMenuItem.Name = "ExitToolStripMenuItem"
-        Me.ExitToolStripMenuItem.SettingsKey = "Form1.ExitToolStripMenuItem"
         Me.ExitToolStripMenuItem.Text = "exit"
         '
         'EditToolStripMenuItem
         '
         Me.EditToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CutToolStripMenuItem, Me.CopyToolStripMenuItem, Me.PasteToolStripMenuItem, Me.UndoToolStripMenuItem, Me.RedoToolStripMenuItem})
         Me.EditToolStripMenuItem.Name = "EditToolStripMenuItem"
-        Me.EditToolStripMenuItem.SettingsKey = "Form1.EditToolStripMenuItem"
         Me.EditToolStripMenuItem.Text = "Edit"
         '
         'CutToolStripMenuItem
         '
         Me.CutToolStripMenuItem.Name = "CutToolStripMenuItem"
-        Me.CutToolStripMenuItem.SettingsKey = "Form1.CutToolStripMenuItem"
         Me.CutToolStripMenuItem.Text = "Cut"
         '
         'CopyToolStripMenuItem
         '
         Me.CopyToolStripMenuItem.Name = "CopyToolStripMenuItem"
-        Me.CopyToolStripMenuItem.SettingsKey = "Form1.CopyToolStripMenuItem"
         Me.CopyToolStripMenuItem.Text = "Copy"
         '
         'PasteToolStripMenuItem
         '
         Me.PasteToolStripMenuItem.Name = "PasteToolStripMenuItem"
-        Me.PasteToolStripMenuItem.SettingsKey = "Form1.PasteToolStripMenuItem"
         Me.PasteToolStripMenuItem.Text = "Paste"
         '
         'UndoToolStripMenuItem
         '
         Me.UndoToolStripMenuItem.Name = "UndoToolStripMenuItem"
-        Me.UndoToolStripMenuItem.SettingsKey = "Form1.UndoToolStripMenuItem"
         Me.UndoToolStripMenuItem.Text = "Undo"
         '
         'RedoToolStripMenuItem
         '
         Me.RedoToolStripMenuItem.Name = "RedoToolStripMenuItem"
-        Me.RedoToolStripMenuItem.SettingsKey = "Form1.RedoToolStripMenuItem"
         Me.RedoToolStripMenuItem.Text = "Redo"
         '
         'OptionsToolStripMenuItem
         '
         Me.OptionsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LocktheEditorToolStripMenuItem, Me.ImagesToolStripMenuItem, Me.CheckSpellingToolStripMenuItem})
         Me.OptionsToolStripMenuItem.Name = "OptionsToolStripMenuItem"
-        Me.OptionsToolStripMenuItem.SettingsKey = "Form1.OptionsToolStripMenuItem"
         Me.OptionsToolStripMenuItem.Text = "Options"
         '
         'LocktheEditorToolStripMenuItem
         '
         Me.LocktheEditorToolStripMenuItem.Name = "LocktheEditorToolStripMenuItem"
-        Me.LocktheEditorToolStripMenuItem.SettingsKey = "Form1.LocktheEditorToolStripMenuItem"
         Me.LocktheEditorToolStripMenuItem.Text = "Lock the Editor"
         '
         'ImagesToolStripMenuItem
         '
         Me.ImagesToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AutoUploadImagesToolStripMenuItem, Me.InsertImageandalwaysFTPToolStripMenuItem, Me.UploadalllocalimagesToolStripMenuItem})
         Me.ImagesToolStripMenuItem.Name = "ImagesToolStripMenuItem"
-        Me.ImagesToolStripMenuItem.SettingsKey = "Form1.ImagesToolStripMenuItem"
         Me.ImagesToolStripMenuItem.Text = "Images"
         '
         'AutoUploadImagesToolStripMenuItem
         '
         Me.AutoUploadImagesToolStripMenuItem.Name = "AutoUploadImagesToolStripMenuItem"
-        Me.AutoUploadImagesToolStripMenuItem.SettingsKey = "Form1.AutoUploadImagesToolStripMenuItem"
         Me.AutoUploadImagesToolStripMenuItem.Text = "Auto Upload Images"
         '
         'InsertImageandalwaysFTPToolStripMenuItem
         '
         Me.InsertImageandalwaysFTPToolStripMenuItem.Name = "InsertImageandalwaysFTPToolStripMenuItem"
-        Me.InsertImageandalwaysFTPToolStripMenuItem.SettingsKey = "Form1.InsertImageandalwaysFTPToolStripMenuItem"
         Me.InsertImageandalwaysFTPToolStripMenuItem.Text = "Insert Image and always FTP"
         '
         'UploadalllocalimagesToolStripMenuItem
         '
         Me.UploadalllocalimagesToolStripMenuItem.Name = "UploadalllocalimagesToolStripMenuItem"
-        Me.UploadalllocalimagesToolStripMenuItem.SettingsKey = "Form1.UploadalllocalimagesToolStripMenuItem"
         Me.UploadalllocalimagesToolStripMenuItem.Text = "Upload all local images"
         '
         'CheckSpellingToolStripMenuItem
         '
         Me.CheckSpellingToolStripMenuItem.Name = "CheckSpellingToolStripMenuItem"
-        Me.CheckSpellingToolStripMenuItem.SettingsKey = "Form1.CheckSpellingToolStripMenuItem"
         Me.CheckSpellingToolStripMenuItem.Text = "Check Spelling"
         '
         'SelectionToolStripMenuItem
         '
         Me.SelectionToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GetSelectionasTextToolStripMenuItem, Me.GetSelectionasHTMLToolStripMenuItem, Me.FormatSelectioninSPANToolStripMenuItem, Me.InsertHTMLToolStripMenuItem})
         Me.SelectionToolStripMenuItem.Name = "SelectionToolStripMenuItem"
-        Me.SelectionToolStripMenuItem.SettingsKey = "Form1.SelectionToolStripMenuItem"
         Me.SelectionToolStripMenuItem.Text = "Selection"
         '
         'GetSelectionasTextToolStripMenuItem
         '
         Me.GetSelectionasTextToolStripMenuItem.Name = "GetSelectionasTextToolStripMenuItem"
-        Me.GetSelectionasTextToolStripMenuItem.SettingsKey = "Form1.GetSelectionasTextToolStripMenuItem"
         Me.GetSelectionasTextToolStripMenuItem.Text = "Get Selection as Text"
         '
         'GetSelectionasHTMLToolStripMenuItem
         '
         Me.GetSelectionasHTMLToolStripMenuItem.Name = "GetSelectionasHTMLToolStripMenuItem"
-        Me.GetSelectionasHTMLToolStripMenuItem.SettingsKey = "Form1.GetSelectionasHTMLToolStripMenuItem"
         Me.GetSelectionasHTMLToolStripMenuItem.Text = "Get Selection as HTML"
         '
         'FormatSelectioninSPANToolStripMenuItem
         '
         Me.FormatSelectioninSPANToolStripMenuItem.Name = "FormatSelectioninSPANToolStripMenuItem"
-        Me.FormatSelectioninSPANToolStripMenuItem.SettingsKey = "Form1.FormatSelectioninSPANToolStripMenuItem"
         Me.FormatSelectioninSPANToolStripMenuItem.Text = "Format Selection in SPAN"
         '
         'InsertHTMLToolStripMenuItem
         '
         Me.InsertHTMLToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.InsertbeforeselectionToolStripMenuItem, Me.InsertafterselectionToolStripMenuItem, Me.InsertandreplaceselectionToolStripMenuItem})
         Me.InsertHTMLToolStripMenuItem.Name = "InsertHTMLToolStripMenuItem"
-        Me.InsertHTMLToolStripMenuItem.SettingsKey = "Form1.InsertHTMLToolStripMenuItem"
         Me.InsertHTMLToolStripMenuItem.Text = "Insert HTML"
         '
         'InsertbeforeselectionToolStripMenuItem
         '
         Me.InsertbeforeselectionToolStripMenuItem.Name = "InsertbeforeselectionToolStripMenuItem"
-        Me.InsertbeforeselectionToolStripMenuItem.SettingsKey = "Form1.InsertbeforeselectionToolStripMenuItem"
         Me.InsertbeforeselectionToolStripMenuItem.Text = "Insert before selection"
         '
         'InsertafterselectionToolStripMenuItem
         '
         Me.InsertafterselectionToolStripMenuItem.Name = "InsertafterselectionToolStripMenuItem"
-        Me.InsertafterselectionToolStripMenuItem.SettingsKey = "Form1.InsertafterselectionToolStripMenuItem"
         Me.InsertafterselectionToolStripMenuItem.Text = "Insert after selection"
         '
         'InsertandreplaceselectionToolStripMenuItem
         '
         Me.InsertandreplaceselectionToolStripMenuItem.Name = "InsertandreplaceselectionToolStripMenuItem"
-        Me.InsertandreplaceselectionToolStripMenuItem.SettingsKey = "Form1.InsertandreplaceselectionToolStripMenuItem"
         Me.InsertandreplaceselectionToolStripMenuItem.Text = "Insert and replace selection"
         '
         'leftRaftingContainer
@@ -295,22 +263,18 @@ Partial Class Form1
         Me.Name = "Form1"
         Me.Text = "Form1"
         Me.MenuStrip1.ResumeLayout(False)
-        CType(Me.leftRaftingContainer, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.rightRaftingContainer, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.topRaftingContainer, System.ComponentModel.ISupportInitialize).EndInit()
         Me.topRaftingContainer.ResumeLayout(False)
         Me.topRaftingContainer.PerformLayout()
-        CType(Me.bottomRaftingContainer, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.AxHTMLed1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
-    Friend WithEvents leftRaftingContainer As System.Windows.Forms.RaftingContainer
-    Friend WithEvents rightRaftingContainer As System.Windows.Forms.RaftingContainer
-    Friend WithEvents topRaftingContainer As System.Windows.Forms.RaftingContainer
-    Friend WithEvents bottomRaftingContainer As System.Windows.Forms.RaftingContainer
+    Friend WithEvents leftRaftingContainer As System.Windows.Forms.ToolStripPanel
+    Friend WithEvents rightRaftingContainer As System.Windows.Forms.ToolStripPanel
+    Friend WithEvents topRaftingContainer As System.Windows.Forms.ToolStripPanel
+    Friend WithEvents bottomRaftingContainer As System.Windows.Forms.ToolStripPanel
     Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents OpenFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SaveToFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
