@@ -159,7 +159,7 @@ namespace lorbeVia
         {
             int start = surface.SelectionStart;
             Match paragraph = Regex.Matches(surface.Text, @"<p\b[^>]*>.*?(</p>|(?=<p\b)|$)", Html).Cast<Match>()
-                .FirstOrDefault(m => m.Index <= start && start <= m.Index + m.Length);
+                .FirstOrDefault(m => m.Index <= start && start < m.Index + m.Length);
             if (paragraph == null)
             {
                 Wrap("<P align=" + align + ">", "</P>");
