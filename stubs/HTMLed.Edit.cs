@@ -21,17 +21,23 @@ namespace lorbeVia
             return path;
         }
 
+        private const string HtmlFiles = "HTML files (*.htm;*.html)|*.htm;*.html|All files (*.*)|*.*";
+
+        /// <summary>
+        /// The path or file: URL given, else the file chosen in a file dialog; null when cancelled.
+        /// </summary>
+        private string PathOrChosen(object url, Func<FileDialog> newDialog)
+        {
+            string path = PathOf(url);
+            if (!string.IsNullOrEmpty(path)) return path;
+            using (FileDialog dialog = newDialog())
+                return dialog.ShowDialog(this) == DialogResult.OK ? dialog.FileName : null;
+        }
+
         public void Open_document(ref object strURL, ref bool openEntireDoc)
         {
-            string path = PathOf(strURL);
-            if (string.IsNullOrEmpty(path))
-            {
-                using (OpenFileDialog dialog = new OpenFileDialog { Filter = "HTML files (*.htm;*.html)|*.htm;*.html|All files (*.*)|*.*" })
-                {
-                    if (dialog.ShowDialog(this) != DialogResult.OK) return;
-                    path = dialog.FileName;
-                }
-            }
+            string path = PathOrChosen(strURL, () => new OpenFileDialog { Filter = HtmlFiles });
+            if (path == null) return;
             string text;
             try { text = File.ReadAllText(path); }
             catch (Exception ex) { RaiseError(2, "Could not open " + path + ": " + ex.Message); return; }
@@ -41,15 +47,8 @@ namespace lorbeVia
 
         public void Save_document(ref object strFilename, ref bool bEntireDocument)
         {
-            string path = PathOf(strFilename);
-            if (string.IsNullOrEmpty(path))
-            {
-                using (SaveFileDialog dialog = new SaveFileDialog { Filter = "HTML files (*.htm;*.html)|*.htm;*.html|All files (*.*)|*.*" })
-                {
-                    if (dialog.ShowDialog(this) != DialogResult.OK) return;
-                    path = dialog.FileName;
-                }
-            }
+            string path = PathOrChosen(strFilename, () => new SaveFileDialog { Filter = HtmlFiles });
+            if (path == null) return;
             try { File.WriteAllText(path, bEntireDocument ? allHTML : Body); }
             catch (Exception ex) { RaiseError(3, "Could not save " + path + ": " + ex.Message); }
         }
@@ -207,8 +206,7 @@ namespace lorbeVia
             if (codeView) title = TakeTitle(text);
             codeView = !codeView;
             Show(codeView ? Compose(text) : TakeBody(text));
-            history = new List<string> { surface.Text };
-            historyPos = 0;
+            ResetHistory();
         }
 
         public bool InCodeView() { return codeView; }
@@ -233,8 +231,7 @@ namespace lorbeVia
         public void CleanUp()
         {
             sinks.Clear();
-            history = new List<string> { surface.Text };
-            historyPos = 0;
+            ResetHistory();
         }
 
         private string Ask(string prompt, string value)

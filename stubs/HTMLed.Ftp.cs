@@ -3,7 +3,6 @@ using System;
 using System.IO;
 using System.Linq;
 using System.Net;
-using System.Reflection;
 using System.Text.RegularExpressions;
 using System.Windows.Forms;
 
@@ -180,15 +179,8 @@ namespace lorbeVia
 
         private void InsertImage(object localImagePath, bool upload)
         {
-            string path = PathOf(localImagePath);
-            if (string.IsNullOrEmpty(path))
-            {
-                using (OpenFileDialog dialog = new OpenFileDialog { Filter = "Images (*.gif;*.jpg;*.jpeg;*.png;*.bmp)|*.gif;*.jpg;*.jpeg;*.png;*.bmp|All files (*.*)|*.*" })
-                {
-                    if (dialog.ShowDialog(this) != DialogResult.OK) return;
-                    path = dialog.FileName;
-                }
-            }
+            string path = PathOrChosen(localImagePath, () => new OpenFileDialog { Filter = "Images (*.gif;*.jpg;*.jpeg;*.png;*.bmp)|*.gif;*.jpg;*.jpeg;*.png;*.bmp|All files (*.*)|*.*" });
+            if (path == null) return;
             string stored = Path.GetFullPath(Path.Combine(LocalImageStore ?? "", Path.GetFileName(path)));
             try { if (Path.GetFullPath(path) != stored) File.Copy(path, stored, true); }
             catch (Exception ex) { RaiseError(5, "Could not store the image " + path + ": " + ex.Message); return; }

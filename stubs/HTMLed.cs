@@ -165,9 +165,14 @@ namespace lorbeVia
             title = originalTitle = newTitle ?? "";
             originalBody = body ?? "";
             Show(codeView ? Compose(originalBody) : originalBody);
+            ResetHistory();
+            IsDirty = false;
+        }
+
+        private void ResetHistory()
+        {
             history = new List<string> { surface.Text };
             historyPos = 0;
-            IsDirty = false;
         }
 
         private void Show(string text)
