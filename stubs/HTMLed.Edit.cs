@@ -2,6 +2,7 @@
 using System;
 using System.Collections.Generic;
 using System.Drawing;
+using System.Drawing.Drawing2D;
 using System.Drawing.Printing;
 using System.IO;
 using System.Linq;
@@ -66,14 +67,25 @@ namespace lorbeVia
                 int next = 0;
                 document.PrintPage += (s, e) =>
                 {
+                    // The text goes on the page as outlines: Mono places and sizes DrawString's text on a printer page in points.
                     RectangleF page = e.MarginBounds;
                     float y = page.Top;
-                    while (next < lines.Length)
+                    using (GraphicsPath text = new GraphicsPath())
                     {
-                        float height = Math.Max(e.Graphics.MeasureString(lines[next], Font, (int)page.Width).Height, Font.GetHeight(e.Graphics));
-                        if (y + height > page.Bottom && y > page.Top) break;
-                        e.Graphics.DrawString(lines[next++], Font, Brushes.Black, new RectangleF(page.Left, y, page.Width, height));
-                        y += height;
+                        while (next < lines.Length)
+                        {
+                            float bottom;
+                            using (GraphicsPath line = new GraphicsPath())
+                            {
+                                line.AddString(lines[next], Font.FontFamily, (int)Font.Style, Font.SizeInPoints * 100 / 72, new RectangleF(page.Left, y, page.Width, page.Height), StringFormat.GenericDefault);
+                                bottom = Math.Max(line.GetBounds().Bottom, y + Font.GetHeight(e.Graphics));
+                                if (bottom > page.Bottom && y > page.Top) break;
+                                text.AddPath(line, false);
+                            }
+                            y = bottom;
+                            next++;
+                        }
+                        e.Graphics.FillPath(Brushes.Black, text);
                     }
                     e.HasMorePages = next < lines.Length;
                 };

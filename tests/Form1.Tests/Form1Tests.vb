@@ -1,6 +1,3 @@
-Imports System.IO
-Imports HTMLed.Tests
-
 Public Class Form1Facts
     Private Shared Function Temp(ByVal name As String) As String
         Dim folder = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
@@ -85,18 +82,28 @@ Public Class Form1Facts
     End Sub
 
     <Fact>
-    Public Sub Print_MakesAPdfAndExitClosesTheWindow()
+    Public Sub Print_MakesAPdfOfInkedPagesAndExitClosesTheWindow()
         Dim pdfs = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
-        Dim before = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs).Length, 0)
+        Dim before = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs), {})
         Using form = Open()
+            form.AxHTMLed1.DocumentText = String.Join(vbLf, Enumerable.Range(1, 150).Select(Function(i) "line " & i))
             Click("OK")
             form.PrintToolStripMenuItem.PerformClick()
             Dim waited = 0
-            While (Not Directory.Exists(pdfs) OrElse Directory.GetFiles(pdfs).Length = before) AndAlso waited < 200
+            While (Not Directory.Exists(pdfs) OrElse Directory.GetFiles(pdfs).Length = before.Length) AndAlso waited < 200
                 Threading.Thread.Sleep(100)
                 waited += 1
             End While
-            Assert.True(Directory.GetFiles(pdfs).Length > before)
+            Threading.Thread.Sleep(1000)
+            Dim pages = Temp("page")
+            Process.Start("pdftoppm", "-png -r 20 """ & Directory.GetFiles(pdfs).Except(before).Single() & """ " & pages).WaitForExit()
+            Dim images = Directory.GetFiles(Path.GetDirectoryName(pages))
+            Assert.True(images.Length > 1)
+            For Each image In images
+                Using page As New Drawing.Bitmap(image)
+                    Assert.Contains(Enumerable.Range(0, page.Width * page.Height), Function(i) page.GetPixel(i Mod page.Width, i \ page.Width).GetBrightness() < 0.5)
+                End Using
+            Next
             form.ExitToolStripMenuItem.PerformClick()
             Assert.True(form.IsDisposed)
         End Using
