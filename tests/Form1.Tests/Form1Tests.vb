@@ -5,8 +5,10 @@ Public Class Form1Facts
         Return Path.Combine(folder, name)
     End Function
 
-    ''' <summary>Answers the next file dialog with this path.</summary>
+    ''' <summary>Answers the next file dialog with this path. The dialog opens in the file's folder: Mono's opens in the last
+    ''' folder a dialog showed, and where that folder is gone, it refuses every name typed.</summary>
     Private Shared Sub ChooseFile(ByVal file As String, ByVal button As String)
+        GetType(Form).Assembly.GetType("System.Windows.Forms.MWFConfig").GetMethod("SetValue").Invoke(Nothing, {"FileDialog", "LastFolder", Path.GetDirectoryName(file)})
         Answer(Function(f)
                    Dim box = All(f).FirstOrDefault(Function(c) TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)
                    If box Is Nothing Then Return False
