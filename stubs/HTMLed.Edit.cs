@@ -140,7 +140,7 @@ namespace lorbeVia
 
         public void InsertAtCursor(ref string hTMLText, ref ed_InsertType insertWhere)
         {
-            int start = surface.SelectionStart, length = surface.SelectionLength;
+            int start = surface.SelectionStart, length = surface.SelectedText.Length;
             if (insertWhere == ed_InsertType.in_insert_before) Replace(start, 0, hTMLText, start + hTMLText.Length, length);
             else if (insertWhere == ed_InsertType.in_insert_after) Replace(start + length, 0, hTMLText, start + length + hTMLText.Length, 0);
             else Replace(start, length, hTMLText, start + hTMLText.Length, 0);
@@ -178,7 +178,7 @@ namespace lorbeVia
             }
             string tag = Regex.Match(paragraph.Value, @"^<p\b[^>]*>", Html).Value;
             string aligned = "<P align=" + align + Regex.Replace(tag.Substring(2), @"\s+align\s*=\s*(""[^""]*""|'[^']*'|[^\s>]+)", "", RegexOptions.IgnoreCase);
-            Replace(paragraph.Index, tag.Length, aligned, start + aligned.Length - tag.Length, surface.SelectionLength);
+            Replace(paragraph.Index, tag.Length, aligned, start + aligned.Length - tag.Length, surface.SelectedText.Length);
         }
 
         public void numbered_list() { List("OL"); }
@@ -248,7 +248,7 @@ namespace lorbeVia
 
         private string Ask(string prompt, string value)
         {
-            using (Form form = new Form { Name = "Prompt", Text = prompt, ClientSize = new Size(360, 56), FormBorderStyle = FormBorderStyle.FixedDialog, StartPosition = FormStartPosition.CenterParent })
+            using (Form form = new Form { Name = "Prompt", Text = prompt, ClientSize = new Size(360, 72), FormBorderStyle = FormBorderStyle.FixedDialog, StartPosition = FormStartPosition.CenterParent })
             {
                 TextBox box = new TextBox { Name = "Value", Text = value, Dock = DockStyle.Top };
                 Button ok = new Button { Text = "OK", DialogResult = DialogResult.OK, Dock = DockStyle.Bottom };
@@ -256,6 +256,7 @@ namespace lorbeVia
                 form.Controls.AddRange(new Control[] { cancel, ok, box });
                 form.AcceptButton = ok;
                 form.CancelButton = cancel;
+                form.ActiveControl = box;
                 return form.ShowDialog(this) == DialogResult.OK ? box.Text : null;
             }
         }

@@ -39,7 +39,7 @@ namespace lorbeVia
                 {
                     if (receive != null) receive(response);
                     int id = ++ftpId;
-                    string message = response.StatusDescription;
+                    string message = response.StatusDescription.TrimEnd('\r', '\n');
                     Raise(sink => sink.FTPSuccess(ref id, ref message));
                 }
                 return true;

@@ -230,6 +230,10 @@ Public Class Form1Facts
             form.AxHTMLed1.selectText(0, 1)
             form.InsertandreplaceselectionToolStripMenuItem.PerformClick()
             Assert.Equal(field & field & "b", form.AxHTMLed1.DocumentHTML)
+            form.AxHTMLed1.DocumentHTML = "aaa" & vbLf & "bbb" & vbLf & "ccc"
+            form.AxHTMLed1.selectText(5, 3)
+            form.InsertafterselectionToolStripMenuItem.PerformClick()
+            Assert.Equal("aaa" & vbLf & "bbb" & vbLf & field & "ccc", form.AxHTMLed1.DocumentHTML)
         End Using
     End Sub
 
