@@ -78,7 +78,7 @@ namespace lorbeVia
 			{
 				// Count is read before any removal. The loop breaks right after RemoveAt, so this
 				// stale bound is never used against the shortened list.
-				int punkIndex = m_aEventSinkHelpers.Count;
+				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
 				if ((0 < punkIndex))
 				{
@@ -153,7 +153,7 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = m_aEventSinkHelpers.Count;
+				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
 				if ((0 < punkIndex))
 				{
@@ -216,7 +216,7 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = m_aEventSinkHelpers.Count;
+				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
 				if ((0 < punkIndex))
 				{
@@ -279,7 +279,7 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = m_aEventSinkHelpers.Count;
+				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
 				if ((0 < punkIndex))
 				{
@@ -342,7 +342,7 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = m_aEventSinkHelpers.Count;
+				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
 				if ((0 < punkIndex))
 				{
@@ -405,7 +405,7 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = m_aEventSinkHelpers.Count;
+				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
 				if ((0 < punkIndex))
 				{
@@ -468,7 +468,7 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = m_aEventSinkHelpers.Count;
+				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
 				if ((0 < punkIndex))
 				{
@@ -531,7 +531,7 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = m_aEventSinkHelpers.Count;
+				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
 				if ((0 < punkIndex))
 				{
@@ -594,7 +594,7 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = m_aEventSinkHelpers.Count;
+				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
 				if ((0 < punkIndex))
 				{

@@ -28,6 +28,7 @@ namespace HTMLed.Tests
                 lorbeVia.__HTMLed_ErrorEventHandler first = (ref int no, ref string desc) => seen.Add("first " + no);
                 lorbeVia.__HTMLed_ErrorEventHandler second = (ref int no, ref string desc) => seen.Add("second " + no);
                 __HTMLed_EventProvider provider = new __HTMLed_EventProvider(editor.Control);
+                provider.remove_Error(first);
                 provider.add_Error(first);
                 provider.add_Error(second);
                 string key = "any";
