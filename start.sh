@@ -4,7 +4,7 @@
 # on 127.0.0.1:21 and the PDF printer, then opens Form1 (under xvfb-run when there is no DISPLAY).
 set -e
 cd "$(dirname "$0")"
-exe=003_HTMLEditor25DesigntimeExample/src/bin/Debug/net48/HTMLEditor25DesigntimeExample.exe
+exe=HTMLEditor25DesigntimeExample/bin/Debug/net48/HTMLEditor25DesigntimeExample.exe
 [ -f "$exe" ] || dotnet build HTMLEditor.sln
 grep -q ' htmleditor\.example$' /etc/hosts || echo '127.0.0.1 htmleditor.example' >> /etc/hosts
 bash .ci/printer
