@@ -1125,11 +1125,10 @@ namespace AxlorbeVia
             // _HTMLed.GetCurrentSelection, or Invoke throws. Through reflection, an error raised
             // by the control arrives wrapped in TargetInvocationException, unlike the overload
             // below.
-            object[] objArray1 = new object[] { System.Reflection.Missing.Value };
+            object[] args = new object[] { System.Reflection.Missing.Value };
             // GetMethod looks up the name alone. It throws AmbiguousMatchException if _HTMLed
             // declares more than one method with this name.
-            object obj1 = typeof(_HTMLed).GetMethod("GetCurrentSelection").Invoke(this.ocx, objArray1);
-            return obj1;
+            return typeof(_HTMLed).GetMethod("GetCurrentSelection").Invoke(this.ocx, args);
         }
 
         /// <summary>
@@ -1191,11 +1190,10 @@ namespace AxlorbeVia
             // Both optional arguments, the directory and the filter, are left as Missing.Value so
             // the control falls back to its own defaults. The array must hold exactly two entries
             // to match the interface method's signature.
-            object[] objArray1 = new object[] { System.Reflection.Missing.Value, System.Reflection.Missing.Value };
-            object obj1 = typeof(_HTMLed).GetMethod("ListFilesFTP").Invoke(this.ocx, objArray1);
+            object[] args = new object[] { System.Reflection.Missing.Value, System.Reflection.Missing.Value };
             // A null result passes through this cast unchanged. A non-null object of any other
             // type throws InvalidCastException here.
-            return (clsDirectoryList) obj1;
+            return (clsDirectoryList) typeof(_HTMLed).GetMethod("ListFilesFTP").Invoke(this.ocx, args);
         }
 
         /// <summary>
@@ -1222,8 +1220,8 @@ namespace AxlorbeVia
             }
             // The image path is left as Missing.Value, so the control decides how to obtain it.
             // The single array slot must match the interface method's one parameter.
-            object[] objArray1 = new object[] { System.Reflection.Missing.Value };
-            typeof(_HTMLed).GetMethod("Insert_Image_NoFTP").Invoke(this.ocx, objArray1);
+            object[] args = new object[] { System.Reflection.Missing.Value };
+            typeof(_HTMLed).GetMethod("Insert_Image_NoFTP").Invoke(this.ocx, args);
         }
 
         /// <summary>
@@ -1328,8 +1326,8 @@ namespace AxlorbeVia
             }
             // Both the URL and the open-entire-document flag are left as Missing.Value so the
             // control applies its defaults. Errors come back wrapped in TargetInvocationException.
-            object[] objArray1 = new object[] { System.Reflection.Missing.Value, System.Reflection.Missing.Value };
-            typeof(_HTMLed).GetMethod("Open_document").Invoke(this.ocx, objArray1);
+            object[] args = new object[] { System.Reflection.Missing.Value, System.Reflection.Missing.Value };
+            typeof(_HTMLed).GetMethod("Open_document").Invoke(this.ocx, args);
         }
 
         /// <summary>
@@ -1357,8 +1355,8 @@ namespace AxlorbeVia
             // Both the file name and the entire-document flag are left as Missing.Value so the
             // control applies its defaults. The array length must stay at two to match the
             // interface.
-            object[] objArray1 = new object[] { System.Reflection.Missing.Value, System.Reflection.Missing.Value };
-            typeof(_HTMLed).GetMethod("Save_document").Invoke(this.ocx, objArray1);
+            object[] args = new object[] { System.Reflection.Missing.Value, System.Reflection.Missing.Value };
+            typeof(_HTMLed).GetMethod("Save_document").Invoke(this.ocx, args);
         }
 
         /// <summary>
@@ -1495,8 +1493,8 @@ namespace AxlorbeVia
             // The image path is left as Missing.Value, so the control's default handling applies.
             // Errors raised inside the control reach the caller wrapped in
             // TargetInvocationException.
-            object[] objArray1 = new object[] { System.Reflection.Missing.Value };
-            typeof(_HTMLed).GetMethod("Insert_Image").Invoke(this.ocx, objArray1);
+            object[] args = new object[] { System.Reflection.Missing.Value };
+            typeof(_HTMLed).GetMethod("Insert_Image").Invoke(this.ocx, args);
         }
 
         public virtual void Insert_Image(ref object localImagePath)
@@ -1519,8 +1517,8 @@ namespace AxlorbeVia
             }
             // The image URL is left as Missing.Value, so the control's default handling applies.
             // The array must keep exactly one entry.
-            object[] objArray1 = new object[] { System.Reflection.Missing.Value };
-            typeof(_HTMLed).GetMethod("insertImageFromURL").Invoke(this.ocx, objArray1);
+            object[] args = new object[] { System.Reflection.Missing.Value };
+            typeof(_HTMLed).GetMethod("insertImageFromURL").Invoke(this.ocx, args);
         }
 
         public virtual void insertImageFromURL(ref string imageURL)
