@@ -28,11 +28,8 @@ namespace lorbeVia
 		/// </summary>
 		private void Init()
 		{
-			UCOMIConnectionPoint pCP = null;
-			Guid m_ctlCLSID = new Guid(new byte[]{0xf9, 0x7c, 0x35, 0xb4, 0x8b, 0x16, 0x0a, 0x45, 0xbf, 0x6f, 0xbd, 0x5c, 0xf3, 0xee, 0x89, 0xa7});
-			m_ConnectionPointContainer.FindConnectionPoint(ref m_ctlCLSID, out pCP);
-
-			m_ConnectionPoint = (UCOMIConnectionPoint)pCP;
+			Guid iid = new Guid(new byte[]{0xf9, 0x7c, 0x35, 0xb4, 0x8b, 0x16, 0x0a, 0x45, 0xbf, 0x6f, 0xbd, 0x5c, 0xf3, 0xee, 0x89, 0xa7});
+			m_ConnectionPointContainer.FindConnectionPoint(ref iid, out m_ConnectionPoint);
 			m_aEventSinkHelpers = new ArrayList();	
 		}
 
@@ -52,11 +49,9 @@ namespace lorbeVia
 				}
 
 				__HTMLed_SinkHelper helper = new __HTMLed_SinkHelper();
-				int cookie = 0;
 				// Advise runs before the helper is stored. If it throws, the list is left
 				// unchanged, and finally still releases the lock.
-				m_ConnectionPoint.Advise(helper, out cookie);
-				helper.m_dwCookie = cookie;
+				m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
 				helper.m_EndImageUploadDelegate = aDelegate;
 
 				m_aEventSinkHelpers.Add(helper);
@@ -78,9 +73,9 @@ namespace lorbeVia
 			{
 				// Count is read before any removal. The loop breaks right after RemoveAt, so this
 				// stale bound is never used against the shortened list.
-				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
+				int sinkCount = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
-				if ((0 < punkIndex))
+				if ((0 < sinkCount))
 				{
 					do
 					{
@@ -96,7 +91,7 @@ namespace lorbeVia
 							// A count of 1 means the sink just removed was the last. In that case
 							// the connection point is released and both fields are cleared, so the
 							// next add calls Init again.
-							if ((punkIndex > 1))
+							if ((sinkCount > 1))
 							{
 								break;
 							}
@@ -107,7 +102,7 @@ namespace lorbeVia
 						}
 						index = (index + 1);
 					}
-					while ((index < punkIndex));
+					while ((index < sinkCount));
 				}
 			}
 			finally
@@ -131,9 +126,7 @@ namespace lorbeVia
 				}
 
 				__HTMLed_SinkHelper helper = new __HTMLed_SinkHelper();
-				int cookie = 0;
-				m_ConnectionPoint.Advise(helper, out cookie);
-				helper.m_dwCookie = cookie;
+				m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
 				helper.m_BeginImageUploadDelegate = aDelegate;
 
 				m_aEventSinkHelpers.Add(helper);
@@ -153,9 +146,9 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
+				int sinkCount = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
-				if ((0 < punkIndex))
+				if ((0 < sinkCount))
 				{
 					do
 					{
@@ -166,7 +159,7 @@ namespace lorbeVia
 						{
 							m_aEventSinkHelpers.RemoveAt(index);
 							m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-							if ((punkIndex > 1))
+							if ((sinkCount > 1))
 							{
 								break;
 							}
@@ -177,7 +170,7 @@ namespace lorbeVia
 						}
 						index = (index + 1);
 					}
-					while ((index < punkIndex));
+					while ((index < sinkCount));
 				}
 			}
 			finally
@@ -198,9 +191,7 @@ namespace lorbeVia
 				}
 
 				__HTMLed_SinkHelper helper = new __HTMLed_SinkHelper();
-				int cookie = 0;
-				m_ConnectionPoint.Advise(helper, out cookie);
-				helper.m_dwCookie = cookie;
+				m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
 				helper.m_ToolButtonClickDelegate = aDelegate;
 
 				m_aEventSinkHelpers.Add(helper);
@@ -216,9 +207,9 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
+				int sinkCount = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
-				if ((0 < punkIndex))
+				if ((0 < sinkCount))
 				{
 					do
 					{
@@ -229,7 +220,7 @@ namespace lorbeVia
 						{
 							m_aEventSinkHelpers.RemoveAt(index);
 							m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-							if ((punkIndex > 1))
+							if ((sinkCount > 1))
 							{
 								break;
 							}
@@ -240,7 +231,7 @@ namespace lorbeVia
 						}
 						index = (index + 1);
 					}
-					while ((index < punkIndex));
+					while ((index < sinkCount));
 				}
 			}
 			finally
@@ -261,9 +252,7 @@ namespace lorbeVia
 				}
 
 				__HTMLed_SinkHelper helper = new __HTMLed_SinkHelper();
-				int cookie = 0;
-				m_ConnectionPoint.Advise(helper, out cookie);
-				helper.m_dwCookie = cookie;
+				m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
 				helper.m_SpellCheckCompleteDelegate = aDelegate;
 
 				m_aEventSinkHelpers.Add(helper);
@@ -279,9 +268,9 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
+				int sinkCount = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
-				if ((0 < punkIndex))
+				if ((0 < sinkCount))
 				{
 					do
 					{
@@ -292,7 +281,7 @@ namespace lorbeVia
 						{
 							m_aEventSinkHelpers.RemoveAt(index);
 							m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-							if ((punkIndex > 1))
+							if ((sinkCount > 1))
 							{
 								break;
 							}
@@ -303,7 +292,7 @@ namespace lorbeVia
 						}
 						index = (index + 1);
 					}
-					while ((index < punkIndex));
+					while ((index < sinkCount));
 				}
 			}
 			finally
@@ -324,9 +313,7 @@ namespace lorbeVia
 				}
 
 				__HTMLed_SinkHelper helper = new __HTMLed_SinkHelper();
-				int cookie = 0;
-				m_ConnectionPoint.Advise(helper, out cookie);
-				helper.m_dwCookie = cookie;
+				m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
 				helper.m_FTPTransferProgressDelegate = aDelegate;
 
 				m_aEventSinkHelpers.Add(helper);
@@ -342,9 +329,9 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
+				int sinkCount = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
-				if ((0 < punkIndex))
+				if ((0 < sinkCount))
 				{
 					do
 					{
@@ -355,7 +342,7 @@ namespace lorbeVia
 						{
 							m_aEventSinkHelpers.RemoveAt(index);
 							m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-							if ((punkIndex > 1))
+							if ((sinkCount > 1))
 							{
 								break;
 							}
@@ -366,7 +353,7 @@ namespace lorbeVia
 						}
 						index = (index + 1);
 					}
-					while ((index < punkIndex));
+					while ((index < sinkCount));
 				}
 			}
 			finally
@@ -387,9 +374,7 @@ namespace lorbeVia
 				}
 
 				__HTMLed_SinkHelper helper = new __HTMLed_SinkHelper();
-				int cookie = 0;
-				m_ConnectionPoint.Advise(helper, out cookie);
-				helper.m_dwCookie = cookie;
+				m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
 				helper.m_ASCIIKeyPressDelegate = aDelegate;
 
 				m_aEventSinkHelpers.Add(helper);
@@ -405,9 +390,9 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
+				int sinkCount = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
-				if ((0 < punkIndex))
+				if ((0 < sinkCount))
 				{
 					do
 					{
@@ -418,7 +403,7 @@ namespace lorbeVia
 						{
 							m_aEventSinkHelpers.RemoveAt(index);
 							m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-							if ((punkIndex > 1))
+							if ((sinkCount > 1))
 							{
 								break;
 							}
@@ -429,7 +414,7 @@ namespace lorbeVia
 						}
 						index = (index + 1);
 					}
-					while ((index < punkIndex));
+					while ((index < sinkCount));
 				}
 			}
 			finally
@@ -450,9 +435,7 @@ namespace lorbeVia
 				}
 
 				__HTMLed_SinkHelper helper = new __HTMLed_SinkHelper();
-				int cookie = 0;
-				m_ConnectionPoint.Advise(helper, out cookie);
-				helper.m_dwCookie = cookie;
+				m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
 				helper.m_FTPErrorDelegate = aDelegate;
 
 				m_aEventSinkHelpers.Add(helper);
@@ -468,9 +451,9 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
+				int sinkCount = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
-				if ((0 < punkIndex))
+				if ((0 < sinkCount))
 				{
 					do
 					{
@@ -481,7 +464,7 @@ namespace lorbeVia
 						{
 							m_aEventSinkHelpers.RemoveAt(index);
 							m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-							if ((punkIndex > 1))
+							if ((sinkCount > 1))
 							{
 								break;
 							}
@@ -492,7 +475,7 @@ namespace lorbeVia
 						}
 						index = (index + 1);
 					}
-					while ((index < punkIndex));
+					while ((index < sinkCount));
 				}
 			}
 			finally
@@ -513,9 +496,7 @@ namespace lorbeVia
 				}
 
 				__HTMLed_SinkHelper helper = new __HTMLed_SinkHelper();
-				int cookie = 0;
-				m_ConnectionPoint.Advise(helper, out cookie);
-				helper.m_dwCookie = cookie;
+				m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
 				helper.m_FTPSuccessDelegate = aDelegate;
 
 				m_aEventSinkHelpers.Add(helper);
@@ -531,9 +512,9 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
+				int sinkCount = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
-				if ((0 < punkIndex))
+				if ((0 < sinkCount))
 				{
 					do
 					{
@@ -544,7 +525,7 @@ namespace lorbeVia
 						{
 							m_aEventSinkHelpers.RemoveAt(index);
 							m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-							if ((punkIndex > 1))
+							if ((sinkCount > 1))
 							{
 								break;
 							}
@@ -555,7 +536,7 @@ namespace lorbeVia
 						}
 						index = (index + 1);
 					}
-					while ((index < punkIndex));
+					while ((index < sinkCount));
 				}
 			}
 			finally
@@ -576,9 +557,7 @@ namespace lorbeVia
 				}
 
 				__HTMLed_SinkHelper helper = new __HTMLed_SinkHelper();
-				int cookie = 0;
-				m_ConnectionPoint.Advise(helper, out cookie);
-				helper.m_dwCookie = cookie;
+				m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
 				helper.m_ErrorDelegate = aDelegate;
 
 				m_aEventSinkHelpers.Add(helper);
@@ -594,9 +573,9 @@ namespace lorbeVia
 			Monitor.Enter(this);
 			try
 			{
-				int punkIndex = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
+				int sinkCount = ((m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count);
 				int index = 0;
-				if ((0 < punkIndex))
+				if ((0 < sinkCount))
 				{
 					do
 					{
@@ -607,7 +586,7 @@ namespace lorbeVia
 						{
 							m_aEventSinkHelpers.RemoveAt(index);
 							m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-							if ((punkIndex > 1))
+							if ((sinkCount > 1))
 							{
 								break;
 							}
@@ -618,7 +597,7 @@ namespace lorbeVia
 						}
 						index = (index + 1);
 					}
-					while ((index < punkIndex));
+					while ((index < sinkCount));
 				}
 			}
 			finally

@@ -44,46 +44,46 @@ namespace lorbeVia
 		/// Arguments pass by reference, so a handler's changes to them are visible to the control
 		/// after the call returns.
 		/// </summary>
-		public void ToolButtonClick(ref string a, ref short b, ref string c, ref bool d)
+		public void ToolButtonClick(ref string toolbar, ref short index, ref string buttonName, ref bool cancel)
 		{
 			if ((m_ToolButtonClickDelegate) != null)
-				m_ToolButtonClickDelegate(ref a, ref b, ref c, ref d);
+				m_ToolButtonClickDelegate(ref toolbar, ref index, ref buttonName, ref cancel);
 		}
 
-		public void SpellCheckComplete(ref bool a)
+		public void SpellCheckComplete(ref bool cancelled)
 		{
 			if ((m_SpellCheckCompleteDelegate) != null)
-				m_SpellCheckCompleteDelegate(ref a);
+				m_SpellCheckCompleteDelegate(ref cancelled);
 		}
 
-		public void FTPTransferProgress(ref int a, ref int b)
+		public void FTPTransferProgress(ref int currentBytes, ref int totalBytes)
 		{
 			if ((m_FTPTransferProgressDelegate) != null)
-				m_FTPTransferProgressDelegate(ref a, ref b);
+				m_FTPTransferProgressDelegate(ref currentBytes, ref totalBytes);
 		}
 
-		public void ASCIIKeyPress(ref int a, ref bool b, ref bool c)
+		public void ASCIIKeyPress(ref int keyCode, ref bool shift, ref bool control)
 		{
 			if ((m_ASCIIKeyPressDelegate) != null)
-				m_ASCIIKeyPressDelegate(ref a, ref b, ref c);
+				m_ASCIIKeyPressDelegate(ref keyCode, ref shift, ref control);
 		}
 
-		public void FTPError(ref int a, ref string b)
+		public void FTPError(ref int errNo, ref string errDesc)
 		{
 			if ((m_FTPErrorDelegate) != null)
-				m_FTPErrorDelegate(ref a, ref b);
+				m_FTPErrorDelegate(ref errNo, ref errDesc);
 		}
 
-		public void FTPSuccess(ref int a, ref string b)
+		public void FTPSuccess(ref int iD, ref string message)
 		{
 			if ((m_FTPSuccessDelegate) != null)
-				m_FTPSuccessDelegate(ref a, ref b);
+				m_FTPSuccessDelegate(ref iD, ref message);
 		}
 
-		public void Error(ref int a, ref string b)
+		public void Error(ref int errNo, ref string errDesc)
 		{
 			if ((m_ErrorDelegate) != null)
-				m_ErrorDelegate(ref a, ref b);
+				m_ErrorDelegate(ref errNo, ref errDesc);
 		}
 			
 		internal __HTMLed_SinkHelper()
